@@ -194,7 +194,7 @@ Friend Class frmAlert
 	End Sub
 	
 	Public Function INIWrite(ByRef iAppName As String, ByRef iKeyName As String, ByRef iKeyString As String, ByRef iFileName As String) As Object
-		
+		INIWrite = WritePrivateProfileString(iAppName, iKeyName, iKeyString, iFileName)
 	End Function
 	
 	Public Function INIRead(ByRef iAppName As String, ByRef iKeyName As String, ByRef iFileName As String) As String
@@ -235,14 +235,15 @@ err_Renamed:
 #End Region
 #Region "Form resize and form events"
 	''' <summary>
-	''' Returns the text after the last backslash, so "C:\app\notes\a.rtf" gives "a.rtf". A path
-	''' with no backslash returns Nothing.
+	''' Returns the text after the last backslash or slash, so "C:\app\notes\a.rtf" and
+	''' "/app/notes/a.rtf" give "a.rtf". A path with neither returns Nothing.
 	''' </summary>
 	Private Function GetFileName(ByVal FilePath As String) As String
 		Dim FileName As String
 		On Error GoTo err_Renamed
 		
 		Dim found As Integer
+		FilePath = Replace(FilePath, "/", "\")
 		found = InStr(FilePath, "\", CompareMethod.Text)
 		If found <> 0 Then
 			Dim tokens As String() = FilePath.Split("\"c)
@@ -484,7 +485,7 @@ err_Renamed:
 			Me.Height = myPreExpandHeight
 			ListBox1.Top = cmdExpand.Top - cmdExpand.Height - 10
 			cmdExpand.Text = "v"
-			If Me.FormBorderStyle = FormBorderStyle.SizableToolWindow Then
+			If Me.FormBorderStyle = FormBorderStyle.Sizable Then
 				' Below a panel height of 213 the larger offsets are used. Example: Me.Height 265
 				' gives an editor 105 high here, against 130 with the other offsets.
 				If Panel1.Height < 213 Then
@@ -806,7 +807,7 @@ err_Renamed:
 			Me.Height = myPreExpandHeight
 			ListBox1.Top = cmdExpand.Top - cmdExpand.Height + 10
 			cmdExpand.Text = "v"
-			If Me.FormBorderStyle = FormBorderStyle.SizableToolWindow Then
+			If Me.FormBorderStyle = FormBorderStyle.Sizable Then
 				If Panel1.Height < 213 Then
 					Label2.Top = Me.Height - 140
 					lblCurrentfile.Top = Me.Height - 140
@@ -1418,7 +1419,7 @@ err_Renamed:
 			End If
 			
 			cmdExpand.Text = "v"
-			If Me.FormBorderStyle = FormBorderStyle.SizableToolWindow Then
+			If Me.FormBorderStyle = FormBorderStyle.Sizable Then
 				If Panel1.Height < 213 Then
 					Label2.Top = Me.Height - 140
 					lblCurrentfile.Top = Me.Height - 140
@@ -1545,11 +1546,11 @@ ErrHandler:
 		myHeight = Me.Height
 		If mnuSizeable.Checked = True Then
 			mnuSizeable.Checked = False
-			Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
+			Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
 			Me.Height = myHeight
 		Else
 			mnuSizeable.Checked = True
-			Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.SizableToolWindow
+			Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
 			Me.Height = myHeight
 		End If
 	End Sub
@@ -1633,7 +1634,7 @@ ErrHandler:
 		preExpandDownRTFHeight = RichTextBox1.Height
 		' A short panel, below 213 for a fixed border or below 200 for a sizable one, widens the
 		' form by 35.
-		If Me.FormBorderStyle = FormBorderStyle.FixedToolWindow Then
+		If Me.FormBorderStyle = FormBorderStyle.FixedSingle Then
 			If Panel1.Height < 213 Then
 				Me.Width = Me.Width + 35
 				cmdExpand.Width = RichTextBox1.Width
@@ -1641,7 +1642,7 @@ ErrHandler:
 				cmdExpand.Width = RichTextBox1.Width
 			End If
 		End If
-		If Me.FormBorderStyle = FormBorderStyle.SizableToolWindow Then
+		If Me.FormBorderStyle = FormBorderStyle.Sizable Then
 			If Panel1.Height < 200 Then
 				Me.Width = Me.Width + 35
 				cmdExpand.Width = RichTextBox1.Width

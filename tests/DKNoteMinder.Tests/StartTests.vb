@@ -1,0 +1,61 @@
+Imports System.IO
+
+Public Class StartTests
+    <Fact>
+    Public Sub StartMakesTheFolderCountsNotesAndPlacesTheWindow()
+        Dim form = Start("a.rtf", "b.rtf")
+        Try
+            Assert.Equal({"a.rtf", "b.rtf"}, form.ListBox1.Items.Cast(Of String)().OrderBy(Function(n) n))
+            Assert.Equal("2", form.lblNoteCount.Text)
+            Assert.Equal("DKNoteMinder (2 notes)", form.nIcon.Text)
+            Assert.NotNull(form.nIcon.Icon)
+            Assert.Equal("5", ReadSetting())
+            Assert.Equal("Caps Off", form.StatusBar1.Panels(0).Text)
+            Assert.Equal(Now.ToLongDateString, form.StatusBar1.Panels(2).Text)
+            Dim panels = form.StatusBar1.Panels.Cast(Of StatusBarPanel)().Sum(Function(p) p.Width)
+            Assert.Equal(265, form.Height)
+            ' mnuDefault, which Load clicks last, adds 35 to a window whose panel is under 213 high.
+            Assert.Equal(panels + 30 + If(form.Panel1.Height < 213, 35, 0), form.Width)
+            Assert.Equal(Screen.GetBounds(form).Width, form.Right)
+            Assert.True(form.chkStayontop.Checked)
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub StartWithoutNotesMakesTheFolderAndShowsNoIcon()
+        Dim form = Start()
+        Try
+            Assert.True(Directory.Exists(Notes))
+            Assert.Equal("0", form.lblNoteCount.Text)
+            Assert.False(form.nIcon.Visible)
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MinutesChosenAreKeptForTheNextStart()
+        Dim form = Start()
+        form.cboMinutes.SelectedItem = "15"
+        form.Dispose()
+        Assert.Equal("15", ReadSetting())
+        form = Restart()
+        Try
+            Assert.Equal("15", form.cboMinutes.Text)
+            ClickOn(form.imgSettings)
+            Assert.Equal(312, form.Height)
+            Assert.False(form.imgSettings.Visible)
+            form.cmdSet.PerformClick()
+            Assert.Equal(193, form.Height)
+            Assert.True(form.imgSettings.Visible)
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+
+    Private Function ReadSetting() As String
+        Return File.ReadAllLines(Settings).Single(Function(l) l.StartsWith("Minutes=")).Substring(8)
+    End Function
+End Class
