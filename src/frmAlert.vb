@@ -387,8 +387,8 @@ err_Renamed:
 	End Sub
 
     ''' <summary>
-    ''' UseShellExecute opens the file with the program registered for its type. Start does not wait
-    ''' for that program.
+    ''' xdg-open opens the file with the program registered for its type; Mono's shell execute
+    ''' never reaches it, and it takes the path with / only. Start does not wait for that program.
     ''' </summary>
     Function ExecuteFile(ByVal FileName As String) As Boolean
 
@@ -396,7 +396,8 @@ err_Renamed:
 
         ' Setup. 
 
-        proc.StartInfo.FileName = FileName
+        proc.StartInfo.FileName = "xdg-open"
+        proc.StartInfo.Arguments = """" & Replace(FileName, "\", "/") & """"
         proc.StartInfo.UseShellExecute = True
         proc.StartInfo.RedirectStandardOutput = False
         proc.Start()
@@ -1104,7 +1105,7 @@ err_Renamed:
 	
 	Private Sub RichTextBox1_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkClickedEventArgs) Handles RichTextBox1.LinkClicked
 		On Error GoTo ErrHandler
-		System.Diagnostics.Process.Start(e.LinkText)
+		System.Diagnostics.Process.Start("xdg-open", """" & e.LinkText & """")
 		Exit Sub
 ErrHandler: 
 		MsgBox("Link Clicked - Error: " & Err.Number & " " & Err.Description)

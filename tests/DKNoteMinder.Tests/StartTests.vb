@@ -44,7 +44,7 @@ Public Class StartTests
         form = Restart()
         Try
             Assert.Equal("15", form.cboMinutes.Text)
-            ClickOn(form.imgSettings)
+            Raise(form.imgSettings, "Click", EventArgs.Empty)
             Assert.Equal(312, form.Height)
             Assert.False(form.imgSettings.Visible)
             form.cmdSet.PerformClick()

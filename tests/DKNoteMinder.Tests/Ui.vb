@@ -32,14 +32,20 @@ Friend Module Ui
         Return form
     End Function
 
-    ''' <summary>Runs act; the first modal window it opens is handed to reply.</summary>
-    Public Sub WhenModal(reply As Action(Of Form), act As Action)
+    ''' <summary>
+    ''' Runs act; each modal window it opens, in turn, is handed to the next reply. Returns the
+    ''' texts of the message boxes among them.
+    ''' </summary>
+    Public Function Run(act As Action, ParamArray replies() As Action(Of Form)) As List(Of String)
+        Dim said As New List(Of String)
+        Dim handled As New HashSet(Of Form)
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick, Sub()
                                    For Each open As Form In Application.OpenForms
-                                       If open.Modal AndAlso open.Visible Then
-                                           timer.Stop()
-                                           reply(open)
+                                       If open.Modal AndAlso open.Visible AndAlso handled.Count < replies.Length AndAlso handled.Add(open) Then
+                                           Dim message = open.GetType().GetProperty("UIAMessage", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                           If message IsNot Nothing Then said.Add(CStr(message.GetValue(open, Nothing)))
+                                           replies(handled.Count - 1)(open)
                                            Exit For
                                        End If
                                    Next
@@ -50,31 +56,43 @@ Friend Module Ui
         Finally
             timer.Dispose()
         End Try
-    End Sub
-
-    ''' <summary>Runs act and answers the message box it shows; returns that box's text, or Nothing.</summary>
-    Public Function Answer(result As DialogResult, act As Action) As String
-        Dim said As String = Nothing
-        WhenModal(Sub(box)
-                      said = CStr(box.GetType().GetProperty("UIAMessage", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box, Nothing))
-                      box.DialogResult = result
-                  End Sub, act)
         Return said
     End Function
 
-    ''' <summary>Runs act and types fileName into the file dialog it opens, then presses Open or Save.</summary>
-    Public Sub Choose(dialog As FileDialog, fileName As String, act As Action)
-        WhenModal(Sub(box)
-                      Dim field = Function(name As String) GetType(FileDialog).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog)
-                      CType(field("fileNameComboBox"), ComboBox).Text = fileName
-                      CType(field("openSaveButton"), Button).PerformClick()
-                  End Sub, act)
+    ''' <summary>Answers a message box or dialog with a button.</summary>
+    Public Function Press(result As DialogResult) As Action(Of Form)
+        Return Sub(box) box.DialogResult = result
+    End Function
+
+    ''' <summary>Types fileName into a file dialog and presses Open or Save.</summary>
+    Public Function Type(dialog As FileDialog, fileName As String) As Action(Of Form)
+        Return Sub(box)
+                   Dim field = Function(name As String) GetType(FileDialog).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog)
+                   CType(field("fileNameComboBox"), ComboBox).Text = fileName
+                   CType(field("openSaveButton"), Button).PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>Raises an event of a control through its protected On method, as a click or drop would.</summary>
+    Public Sub Raise(control As Control, eventName As String, args As EventArgs)
+        control.GetType().GetMethod("On" & eventName, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {args.GetType()}, Nothing).Invoke(control, {args})
     End Sub
 
-    ''' <summary>A mouse click on a control that has no PerformClick.</summary>
-    Public Sub ClickOn(control As Control)
-        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {EventArgs.Empty})
-    End Sub
+    ''' <summary>
+    ''' Puts a program of that name first on PATH that only writes down its arguments, so a test
+    ''' sees what the form handed on; returns the file they are written to.
+    ''' </summary>
+    Public Function Record(program As String) As String
+        Dim folder = Path.Combine(Path.GetTempPath(), "dknoteminder-tests")
+        Dim log = Path.Combine(folder, program & ".log")
+        Directory.CreateDirectory(folder)
+        File.Delete(log)
+        File.WriteAllText(Path.Combine(folder, program), "#!/bin/sh" & vbLf & "printf '%s\n' ""$*"" >> '" & log & "'" & vbLf)
+        Process.Start("chmod", "+x " & Path.Combine(folder, program)).WaitForExit()
+        Dim search = Environment.GetEnvironmentVariable("PATH")
+        If Not search.StartsWith(folder) Then Environment.SetEnvironmentVariable("PATH", folder & ":" & search)
+        Return log
+    End Function
 
     ''' <summary>Pumps messages until done is true or five seconds have passed.</summary>
     Public Function PumpUntil(done As Func(Of Boolean)) As Boolean
