@@ -1752,6 +1752,14 @@ ErrHandler:
 	
 	
 	
+	''' <summary>
+	''' Finds as RichTextBox.Find does on Windows, where a match is also selected; Mono's Find only
+	''' returns where the match starts, or -1.
+	''' </summary>
+	Private Function FindAndSelect(ByVal textToFind As String, ByVal start As Integer) As Integer
+		FindAndSelect = RichTextBox1.Find(textToFind, start, RichTextBoxFinds.None)
+		If FindAndSelect >= 0 Then RichTextBox1.Select(FindAndSelect, Len(textToFind))
+	End Function
 	
 	Private Sub cmdFindNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFindNext.Click
 		On Error GoTo err_Renamed
@@ -1780,9 +1788,9 @@ ErrHandler:
 		For i = myPos To RichTextBox1.Rtf.Length
 			myPrevPosX = myPosX
 			If i = 0 Then
-				RichTextBox1.Find(textToFind, 0, RichTextBoxFinds.None)
+				FindAndSelect(textToFind, 0)
 			Else
-				RichTextBox1.Find(textToFind, myPosX, RichTextBoxFinds.None)
+				FindAndSelect(textToFind, myPosX)
 			End If
 			If intstartPosition = Me.RichTextBox1.SelectionStart Then ' this is to end at last item and ignore subsequent items
 				Exit For
@@ -1835,9 +1843,9 @@ err_Renamed:
 		For i = myPosX To RichTextBox1.Rtf.Length
 			myPrevPosX = myPosX
 			If i = 0 Then
-				RichTextBox1.Find(textToFind, 0, RichTextBoxFinds.None)
+				FindAndSelect(textToFind, 0)
 			Else
-				RichTextBox1.Find(textToFind, myPosX, RichTextBoxFinds.None)
+				FindAndSelect(textToFind, myPosX)
 			End If
 			If intstartPosition = Me.RichTextBox1.SelectionStart Then ' this is to end at last item and ignore subsequent items
 				Exit Sub
@@ -1855,7 +1863,7 @@ err_Renamed:
 				RichTextBox1.SelectedText = replaceText
                 Me.RichTextBox1.SelectionStart = 0
                 RichTextBox1.SelectionLength = 0
-				myPosX = myPosX + 1
+				myPosX = intstartPosition + Len(replaceText)
 				
 			End If
 			

@@ -55,6 +55,50 @@ Public Class StartTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ASecondCopySaysOneIsRunningAndEnds()
+        Dim folder = AppDomain.CurrentDomain.BaseDirectory
+        Dim start = Function() Process.Start(Path.Combine(folder, "DKNoteMinder"), """" & Path.Combine(folder, "DKNoteMinder.exe") & """")
+        Dim first = start()
+        Try
+            Assert.True(PumpUntil(Function() Windows().Length = 1))
+            Dim main = Windows()
+            Dim second = start()
+            Assert.True(PumpUntil(Function() Windows().Length = 2))
+            Xdotool("windowfocus --sync " & Windows().Except(main).Single() & " key Return")
+            Assert.True(second.WaitForExit(5000))
+            Assert.False(first.HasExited)
+        Finally
+            If Not first.HasExited Then first.Kill()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub StatusBarFollowsCapsLock()
+        Dim form = Start()
+        Try
+            Xdotool("key Caps_Lock")
+            Assert.True(PumpUntil(Function() form.StatusBar1.Panels(0).Text = "Caps On"))
+            Xdotool("key Caps_Lock")
+            Assert.True(PumpUntil(Function() form.StatusBar1.Panels(0).Text = "Caps Off"))
+            Assert.Equal(Now.ToShortTimeString, form.StatusBar1.Panels(3).Text)
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>The shown windows titled DKNoteMinder on the display, main windows and boxes alike.</summary>
+    Private Function Windows() As String()
+        Return Xdotool("search --onlyvisible --name ^DKNoteMinder$").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+    End Function
+
+    Private Function Xdotool(arguments As String) As String
+        Dim run = Process.Start(New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim output = run.StandardOutput.ReadToEnd()
+        run.WaitForExit()
+        Return output
+    End Function
+
     Private Function ReadSetting() As String
         Return File.ReadAllLines(Settings).Single(Function(l) l.StartsWith("Minutes=")).Substring(8)
     End Function

@@ -73,9 +73,9 @@ Friend Module Ui
                End Sub
     End Function
 
-    ''' <summary>Raises an event of a control through its protected On method, as a click or drop would.</summary>
-    Public Sub Raise(control As Control, eventName As String, args As EventArgs)
-        control.GetType().GetMethod("On" & eventName, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {args.GetType()}, Nothing).Invoke(control, {args})
+    ''' <summary>Raises an event through its On method, as a click or drop would.</summary>
+    Public Sub Raise(target As Object, eventName As String, args As EventArgs)
+        target.GetType().GetMethod("On" & eventName, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {args.GetType()}, Nothing).Invoke(target, {args})
     End Sub
 
     ''' <summary>

@@ -1,0 +1,145 @@
+Imports System.IO
+
+Public Class WindowTests
+    <Fact>
+    Public Sub DefaultSizeableAndStayOnTopSetTheWindow()
+        Dim form = Start()
+        Try
+            Dim width = form.Width
+            form.cmdExpand.PerformClick()
+            form.mnuDefault.PerformClick()
+            Assert.Equal(265, form.Height)
+            Assert.Equal(width, form.Width)
+            Assert.False(form.ListBox1.Visible)
+            Assert.Equal(Screen.GetBounds(form).Width, form.Right)
+
+            form.mnuSizeable.PerformClick()
+            Assert.Equal(FormBorderStyle.Sizable, form.FormBorderStyle)
+            Assert.True(form.mnuSizeable.Checked)
+            form.mnuSizeable.PerformClick()
+            Assert.Equal(FormBorderStyle.FixedSingle, form.FormBorderStyle)
+
+            form.mnuStayontop.PerformClick()
+            Assert.True(form.mnuStayontop.Checked)
+            Assert.True(form.mTop)
+            Dim said = Run(Sub() Raise(form.chkStayontop, "Click", EventArgs.Empty), Press(DialogResult.OK))
+            Assert.Equal({"mTop = False"}, said)
+            Assert.False(form.chkStayontop.Checked)
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ExitOffersToSaveThenFadesToTheTrayAndTheTrayShowsItAgain()
+        Dim form = Start()
+        Try
+            form.RichTextBox1.Text = "unsaved"
+            Dim said = Run(Sub() form.mnuExitDKNoteMinder.PerformClick(), Press(DialogResult.Yes), Type(form.SaveFileDialog1, "left.rtf"))
+            Assert.Equal({"Do you want to save the changes?"}, said)
+            Assert.True(File.Exists(Path.Combine(Notes, "left.rtf")))
+            Assert.True(PumpUntil(Function() Not form.Visible))
+            Assert.Equal(1.0, form.Opacity)
+
+            Raise(form.nIcon, "Click", EventArgs.Empty)
+            Assert.True(form.Visible)
+            Raise(form.nIcon, "Click", EventArgs.Empty)
+            Assert.True(PumpUntil(Function() Not form.Visible))
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CloseBoxAndPictureHideInsteadOfClosing()
+        Dim form = Start()
+        Try
+            form.Close()
+            Assert.False(form.IsDisposed)
+            Assert.True(PumpUntil(Function() Not form.Visible))
+            form.Show()
+            Raise(form.Image1, "Click", EventArgs.Empty)
+            Assert.True(PumpUntil(Function() Not form.Visible))
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TrayExitQuitsAfterTheSameOffer()
+        Dim form = Start()
+        Try
+            form.RichTextBox1.Text = "unsaved"
+            Dim said = Run(Sub() form.mnuExit.PerformClick(), Press(DialogResult.No))
+            Assert.Equal({"Do you want to save the changes?"}, said)
+            Assert.True(form.IsDisposed)
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CalendarOpensFromTheMenuAndTheDatePanelAndOkHidesIt()
+        Dim form = Start()
+        Try
+            Dim shown As New List(Of Form)
+            Dim ok = Sub(box As Form)
+                         shown.Add(box)
+                         CType(box, frmCal).cmdOK.PerformClick()
+                     End Sub
+            Run(Sub() form.mnuCalendar.PerformClick(), ok)
+            Run(Sub() Raise(form.StatusBar1, "PanelClick", New StatusBarPanelClickEventArgs(form.StatusBar1.Panels(2), MouseButtons.Left, 1, 0, 0)), ok)
+            Assert.Equal(2, shown.Count)
+            Assert.All(shown, Sub(calendar) Assert.False(calendar.Visible))
+            Assert.Same(form.fCal, shown(1))
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsTheNameAndVersionFromBothMenus()
+        Dim form = Start()
+        Try
+            Dim shown As New List(Of frmAbout)
+            Dim ok = Sub(box As Form)
+                         shown.Add(CType(box, frmAbout))
+                         CType(box, frmAbout).cmdOK.PerformClick()
+                     End Sub
+            Run(Sub() form.mnuAboutDKNoteMinder.PerformClick(), ok)
+            Run(Sub() form.mnuAbout.PerformClick(), ok)
+            Assert.Equal(2, shown.Count)
+            Assert.Equal("DKNoteMinder", shown(0).lblName.Text)
+            Assert.StartsWith("Version 1.0", shown(0).lblVersion.Text)
+            Assert.All(shown, Sub(about) Assert.False(about.Visible))
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LinkGoesToTheDesktop()
+        Dim log = Record("xdg-open")
+        Dim form = Start()
+        Try
+            Raise(form.RichTextBox1, "LinkClicked", New LinkClickedEventArgs("http://example.com/a?b=1#c"))
+            Assert.True(PumpUntil(Function() File.Exists(log)))
+            Assert.Equal("http://example.com/a?b=1#c", File.ReadAllText(log).Trim())
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LoadFormShowsTheKeptForm()
+        Dim calendar As New frmCal
+        Try
+            colForms.Add(calendar, "calendar")
+            loadForm("calendar")
+            Assert.True(calendar.Visible)
+        Finally
+            colForms.Remove("calendar")
+            calendar.Dispose()
+        End Try
+    End Sub
+End Class
