@@ -3,6 +3,9 @@ Partial Class frmAlert
 	'Form overrides dispose to clean up the component list.
 	Protected Overrides Sub Dispose(ByVal Disposing As Boolean)
 		If Disposing Then
+			' Under Mono a shown tray icon that is only disposed stays registered, and its
+			' finalizer fails at exit; hiding it first takes it away.
+			nIcon.Visible = False
 			If Not components Is Nothing Then
 				components.Dispose()
 			End If

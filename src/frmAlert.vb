@@ -1205,12 +1205,13 @@ err_Renamed:
 	
 	''' <summary>
 	''' The tray icon toggles the window: a visible window fades out and hides, and a hidden one is
-	''' shown.
+	''' shown. A right click raises Click too; under Mono the tray menu's choice runs first, so after
+	''' its Exit the form is already gone.
 	''' </summary>
 	Private Sub nIcon_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nIcon.Click
 		If Me.Visible = True Then
 			Timer2.Enabled = True
-		Else
+		ElseIf Not Me.IsDisposed Then
 			Me.Show()
 		End If
 		
