@@ -67,12 +67,15 @@ Public Class WindowTests
 
     <Fact>
     Public Sub TrayExitQuitsAfterTheSameOffer()
-        Dim form = Start()
+        Dim form = Start("a.rtf")
         Try
             form.RichTextBox1.Text = "unsaved"
             Dim said = Run(Sub() form.mnuExit.PerformClick(), Press(DialogResult.No))
             Assert.Equal({"Do you want to save the changes?"}, said)
             Assert.True(form.IsDisposed)
+            Assert.False(form.nIcon.Visible)
+            ' The click of the same right click on the tray icon comes after the menu's Exit.
+            Raise(form.nIcon, "Click", EventArgs.Empty)
         Finally
             form.Dispose()
         End Try
