@@ -1,8 +1,7 @@
 Public Class EditTests
     <Fact>
     Public Sub CutCopyPasteSelectAllAndUndoEditTheNote()
-        Dim form = Start()
-        Try
+        Using form = Start()
             form.RichTextBox1.Text = "hello world"
             form.RichTextBox1.Select(0, 6)
             form.mnuCopy.PerformClick()
@@ -16,15 +15,12 @@ Public Class EditTests
             Assert.StartsWith("hello worldhello ", form.RichTextBox1.Text)
             form.mnuSelectAll.PerformClick()
             Assert.Equal(form.RichTextBox1.TextLength, form.RichTextBox1.SelectionLength)
-        Finally
-            form.Dispose()
-        End Try
+        End Using
     End Sub
 
     <Fact>
     Public Sub FormatSetsFontColoursAndWordWrap()
-        Dim form = Start()
-        Try
+        Using form = Start()
             form.RichTextBox1.Text = "styled"
             form.RichTextBox1.SelectAll()
             form.FontDialog1.Font = New Font("Arial", 14)
@@ -46,28 +42,22 @@ Public Class EditTests
             form.mnuwordwrap.PerformClick()
             Assert.True(form.RichTextBox1.WordWrap)
             Assert.True(form.mnuwordwrap.Checked)
-        Finally
-            form.Dispose()
-        End Try
+        End Using
     End Sub
 
     <Fact>
     Public Sub TimeStampPutsTheDateAndTimeIntoTheNote()
-        Dim form = Start()
-        Try
+        Using form = Start()
             form.RichTextBox1.Text = "met at "
             form.mnuTimeDate.PerformClick()
             Dim stamp = CDate(form.RichTextBox1.Text.Substring(7))
             Assert.InRange(stamp, Now.AddMinutes(-1), Now)
-        Finally
-            form.Dispose()
-        End Try
+        End Using
     End Sub
 
     <Fact>
     Public Sub FindNextSelectsEachMatchThenEndsTheSearch()
-        Dim form = Start()
-        Try
+        Using form = Start()
             Dim width = form.Width
             form.mnuFindReplace.PerformClick()
             Assert.True(form.GroupBox1.Visible)
@@ -86,15 +76,12 @@ Public Class EditTests
             Assert.Equal(width, form.Width)
             Assert.Equal("", form.TextBox1.Text)
             Assert.False(form.cmdFindNext.Enabled)
-        Finally
-            form.Dispose()
-        End Try
+        End Using
     End Sub
 
     <Fact>
     Public Sub ReplaceAllReplacesEveryMatchOrSaysNotFound()
-        Dim form = Start()
-        Try
+        Using form = Start()
             form.mnuFindReplace.PerformClick()
             form.RichTextBox1.Text = "abc abc xyz"
             form.TextBox1.Text = "abc"
@@ -104,8 +91,6 @@ Public Class EditTests
             form.TextBox1.Text = "zzz"
             Assert.Equal({"zzz not found."}, Run(Sub() form.cmdReplaceAll.PerformClick(), Press(DialogResult.OK)))
             Assert.Equal("q q xyz", form.RichTextBox1.Text)
-        Finally
-            form.Dispose()
-        End Try
+        End Using
     End Sub
 End Class

@@ -3,8 +3,7 @@ Imports System.IO
 Public Class NoteTests
     <Fact>
     Public Sub NewOffersToSaveUnsavedTextThenEmptiesTheEditor()
-        Dim form = Start()
-        Try
+        Using form = Start()
             form.RichTextBox1.Text = "first words"
             Dim said = Run(Sub() form.mnuNew.PerformClick(), Press(DialogResult.Yes), Type(form.SaveFileDialog3, "kept.rtf"))
             Assert.Equal({"Do you want to save the changes?"}, said)
@@ -16,28 +15,22 @@ Public Class NoteTests
             Run(Sub() form.mnuNew.PerformClick(), Press(DialogResult.No))
             Assert.Equal({"kept.rtf"}, Directory.GetFiles(Notes).Select(AddressOf Path.GetFileName))
             Assert.Equal("", form.RichTextBox1.Text)
-        Finally
-            form.Dispose()
-        End Try
+        End Using
     End Sub
 
     <Fact>
     Public Sub OpenLoadsTheChosenNoteUnchanged()
-        Dim form = Start("a.rtf")
-        Try
+        Using form = Start("a.rtf")
             Run(Sub() form.mnuOpen.PerformClick(), Type(form.OpenFileDialog1, "a.rtf"))
             Assert.Equal("text of a.rtf", form.RichTextBox1.Text.Trim())
             Assert.Equal("a.rtf", form.lblCurrentfile.Text)
             Assert.Empty(Run(Sub() form.mnuNew.PerformClick(), Press(DialogResult.Yes)))
-        Finally
-            form.Dispose()
-        End Try
+        End Using
     End Sub
 
     <Fact>
     Public Sub SaveWritesANamedNoteAndAsksANameForANewOne()
-        Dim form = Start("a.rtf")
-        Try
+        Using form = Start("a.rtf")
             form.RichTextBox1.Text = "new text"
             Run(Sub() form.mnuSave.PerformClick(), Type(form.SaveFileDialog3, "b.rtf"))
             Assert.Equal("b.rtf", form.lblCurrentfile.Text)
@@ -46,29 +39,23 @@ Public Class NoteTests
             form.RichTextBox1.Text = "changed text"
             form.mnuSave.PerformClick()
             Assert.Contains("changed text", File.ReadAllText(Path.Combine(Notes, "b.rtf")))
-        Finally
-            form.Dispose()
-        End Try
+        End Using
     End Sub
 
     <Fact>
     Public Sub SaveAsWritesUnderTheChosenName()
-        Dim form = Start("a.rtf")
-        Try
+        Using form = Start("a.rtf")
             form.RichTextBox1.Text = "copy"
             Run(Sub() form.mnuSaveAs.PerformClick(), Type(form.SaveFileDialog1, "c.rtf"))
             Assert.Contains("copy", File.ReadAllText(Path.Combine(Notes, "c.rtf")))
             Assert.Equal("c.rtf", form.lblCurrentfile.Text)
             Assert.Equal("2", form.lblNoteCount.Text)
-        Finally
-            form.Dispose()
-        End Try
+        End Using
     End Sub
 
     <Fact>
     Public Sub ExpandShowsAndHidesTheList()
-        Dim form = Start("a.rtf")
-        Try
+        Using form = Start("a.rtf")
             Dim height = form.Height
             form.cmdExpand.PerformClick()
             Assert.True(form.ListBox1.Visible)
@@ -79,15 +66,12 @@ Public Class NoteTests
             Assert.False(form.ListBox1.Visible)
             Assert.Equal("v", form.cmdExpand.Text)
             Assert.Equal(height, form.Height)
-        Finally
-            form.Dispose()
-        End Try
+        End Using
     End Sub
 
     <Fact>
     Public Sub DoubleClickAndDropOpenANote()
-        Dim form = Start("a.rtf", "b.rtf")
-        Try
+        Using form = Start("a.rtf", "b.rtf")
             form.ListBox1.SelectedItem = "b.rtf"
             Raise(form.ListBox1, "DoubleClick", EventArgs.Empty)
             Assert.Equal("text of b.rtf", form.RichTextBox1.Text.Trim())
@@ -99,15 +83,12 @@ Public Class NoteTests
 
             Dim said = Run(Sub() Raise(form.RichTextBox1, "DragDrop", Dropped("none.rtf")), Press(DialogResult.OK))
             Assert.StartsWith("Drag Drop - Error:", said.Single())
-        Finally
-            form.Dispose()
-        End Try
+        End Using
     End Sub
 
     <Fact>
     Public Sub ListMenuOpensAndDeletesButNotTheOpenNote()
-        Dim form = Start("a.rtf", "b.rtf")
-        Try
+        Using form = Start("a.rtf", "b.rtf")
             form.ListBox1.SelectedItem = "a.rtf"
             form.mnuListboxOpen.PerformClick()
             Assert.Equal("a.rtf", form.lblCurrentfile.Text)
@@ -122,54 +103,43 @@ Public Class NoteTests
             Assert.Equal({"Do you want to delete file: b.rtf?"}, said)
             Assert.False(File.Exists(Path.Combine(Notes, "b.rtf")))
             Assert.Equal({"a.rtf"}, form.ListBox1.Items.Cast(Of String))
-        Finally
-            form.Dispose()
-        End Try
+        End Using
     End Sub
 
     <Fact>
     Public Sub ListButtonsAddTextNotesEmptyTheListAndFindTheFolder()
-        Dim form = Start("a.rtf", "t.txt")
-        Try
+        Using form = Start("a.rtf", "t.txt")
             form.cmdLoadFiles.PerformClick()
             Assert.Equal({"a.rtf", "t.txt"}, form.ListBox1.Items.Cast(Of String))
             form.cmdRemovefilenames.PerformClick()
             Assert.Empty(form.ListBox1.Items)
             form.cmdDirExists.PerformClick()
             Assert.Equal("notes", form.lblCurrentfile.Text)
-        Finally
-            form.Dispose()
-        End Try
+        End Using
     End Sub
 
     <Fact>
     Public Sub OpenWithHandsTheSelectedNoteToTheDesktop()
         Dim log = Record("xdg-open")
-        Dim form = Start("a.rtf")
-        Try
+        Using form = Start("a.rtf")
             form.ListBox1.SelectedItem = "a.rtf"
             form.cmdSendtoWrdpad.PerformClick()
             Assert.True(PumpUntil(Function() File.Exists(log)))
             Assert.Equal(Path.Combine(Notes, "a.rtf"), File.ReadAllText(log).Trim())
-        Finally
-            form.Dispose()
-        End Try
+        End Using
     End Sub
 
     <Fact>
     Public Sub PrintHandsTheSelectedNoteToWordpadAndNeedsOne()
         Dim log = Record("wordpad.exe")
-        Dim form = Start("a.rtf")
-        Try
+        Using form = Start("a.rtf")
             Dim said = Run(Sub() form.mnuPrint.PerformClick(), Press(DialogResult.OK))
             Assert.Equal({"You must select a file from list first."}, said)
             form.ListBox1.SelectedItem = "a.rtf"
             form.mnuPrint.PerformClick()
             Assert.True(PumpUntil(Function() File.Exists(log)))
             Assert.Equal(Folder & "\notes\a.rtf", File.ReadAllText(log).Trim())
-        Finally
-            form.Dispose()
-        End Try
+        End Using
     End Sub
 
     Private Function Dropped(name As String) As DragEventArgs

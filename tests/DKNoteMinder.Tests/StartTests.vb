@@ -3,8 +3,7 @@ Imports System.IO
 Public Class StartTests
     <Fact>
     Public Sub StartMakesTheFolderCountsNotesAndPlacesTheWindow()
-        Dim form = Start("a.rtf", "b.rtf")
-        Try
+        Using form = Start("a.rtf", "b.rtf")
             Assert.Equal({"a.rtf", "b.rtf"}, form.ListBox1.Items.Cast(Of String)().OrderBy(Function(n) n))
             Assert.Equal("2", form.lblNoteCount.Text)
             Assert.Equal("DKNoteMinder (2 notes)", form.nIcon.Text)
@@ -18,31 +17,25 @@ Public Class StartTests
             Assert.Equal(panels + 30 + If(form.Panel1.Height < 213, 35, 0), form.Width)
             Assert.Equal(Screen.GetBounds(form).Width, form.Right)
             Assert.True(form.chkStayontop.Checked)
-        Finally
-            form.Dispose()
-        End Try
+        End Using
     End Sub
 
     <Fact>
     Public Sub StartWithoutNotesMakesTheFolderAndShowsNoIcon()
-        Dim form = Start()
-        Try
+        Using form = Start()
             Assert.True(Directory.Exists(Notes))
             Assert.Equal("0", form.lblNoteCount.Text)
             Assert.False(form.nIcon.Visible)
-        Finally
-            form.Dispose()
-        End Try
+        End Using
     End Sub
 
     <Fact>
     Public Sub MinutesChosenAreKeptForTheNextStart()
-        Dim form = Start()
-        form.cboMinutes.SelectedItem = "15"
-        form.Dispose()
+        Using first = Start()
+            first.cboMinutes.SelectedItem = "15"
+        End Using
         Assert.Equal("15", ReadSetting())
-        form = Restart()
-        Try
+        Using form = Restart()
             Assert.Equal("15", form.cboMinutes.Text)
             Raise(form.imgSettings, "Click", EventArgs.Empty)
             Assert.Equal(312, form.Height)
@@ -50,9 +43,7 @@ Public Class StartTests
             form.cmdSet.PerformClick()
             Assert.Equal(193, form.Height)
             Assert.True(form.imgSettings.Visible)
-        Finally
-            form.Dispose()
-        End Try
+        End Using
     End Sub
 
     <Fact>
@@ -75,16 +66,13 @@ Public Class StartTests
 
     <Fact>
     Public Sub StatusBarFollowsCapsLock()
-        Dim form = Start()
-        Try
+        Using form = Start()
             Xdotool("key Caps_Lock")
             Assert.True(PumpUntil(Function() form.StatusBar1.Panels(0).Text = "Caps On"))
             Xdotool("key Caps_Lock")
             Assert.True(PumpUntil(Function() form.StatusBar1.Panels(0).Text = "Caps Off"))
             Assert.Equal(Now.ToShortTimeString, form.StatusBar1.Panels(3).Text)
-        Finally
-            form.Dispose()
-        End Try
+        End Using
     End Sub
 
     ''' <summary>The shown windows titled DKNoteMinder on the display, main windows and boxes alike.</summary>

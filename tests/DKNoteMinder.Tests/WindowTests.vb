@@ -3,8 +3,7 @@ Imports System.IO
 Public Class WindowTests
     <Fact>
     Public Sub DefaultSizeableAndStayOnTopSetTheWindow()
-        Dim form = Start()
-        Try
+        Using form = Start()
             Dim width = form.Width
             form.cmdExpand.PerformClick()
             form.mnuDefault.PerformClick()
@@ -25,15 +24,12 @@ Public Class WindowTests
             Dim said = Run(Sub() Raise(form.chkStayontop, "Click", EventArgs.Empty), Press(DialogResult.OK))
             Assert.Equal({"mTop = False"}, said)
             Assert.False(form.chkStayontop.Checked)
-        Finally
-            form.Dispose()
-        End Try
+        End Using
     End Sub
 
     <Fact>
     Public Sub ExitOffersToSaveThenFadesToTheTrayAndTheTrayShowsItAgain()
-        Dim form = Start()
-        Try
+        Using form = Start()
             form.RichTextBox1.Text = "unsaved"
             Dim said = Run(Sub() form.mnuExitDKNoteMinder.PerformClick(), Press(DialogResult.Yes), Type(form.SaveFileDialog1, "left.rtf"))
             Assert.Equal({"Do you want to save the changes?"}, said)
@@ -45,30 +41,24 @@ Public Class WindowTests
             Assert.True(form.Visible)
             Raise(form.nIcon, "Click", EventArgs.Empty)
             Assert.True(PumpUntil(Function() Not form.Visible))
-        Finally
-            form.Dispose()
-        End Try
+        End Using
     End Sub
 
     <Fact>
     Public Sub CloseBoxAndPictureHideInsteadOfClosing()
-        Dim form = Start()
-        Try
+        Using form = Start()
             form.Close()
             Assert.False(form.IsDisposed)
             Assert.True(PumpUntil(Function() Not form.Visible))
             form.Show()
             Raise(form.Image1, "Click", EventArgs.Empty)
             Assert.True(PumpUntil(Function() Not form.Visible))
-        Finally
-            form.Dispose()
-        End Try
+        End Using
     End Sub
 
     <Fact>
     Public Sub TrayExitQuitsAfterTheSameOffer()
-        Dim form = Start("a.rtf")
-        Try
+        Using form = Start("a.rtf")
             form.RichTextBox1.Text = "unsaved"
             Dim said = Run(Sub() form.mnuExit.PerformClick(), Press(DialogResult.No))
             Assert.Equal({"Do you want to save the changes?"}, said)
@@ -76,15 +66,12 @@ Public Class WindowTests
             Assert.False(form.nIcon.Visible)
             ' The click of the same right click on the tray icon comes after the menu's Exit.
             Raise(form.nIcon, "Click", EventArgs.Empty)
-        Finally
-            form.Dispose()
-        End Try
+        End Using
     End Sub
 
     <Fact>
     Public Sub CalendarOpensFromTheMenuAndTheDatePanelAndOkHidesIt()
-        Dim form = Start()
-        Try
+        Using form = Start()
             Dim shown As New List(Of Form)
             Dim ok = Sub(box As Form)
                          shown.Add(box)
@@ -95,15 +82,12 @@ Public Class WindowTests
             Assert.Equal(2, shown.Count)
             Assert.All(shown, Sub(calendar) Assert.False(calendar.Visible))
             Assert.Same(form.fCal, shown(1))
-        Finally
-            form.Dispose()
-        End Try
+        End Using
     End Sub
 
     <Fact>
     Public Sub AboutShowsTheNameAndVersionFromBothMenus()
-        Dim form = Start()
-        Try
+        Using form = Start()
             Dim shown As New List(Of frmAbout)
             Dim ok = Sub(box As Form)
                          shown.Add(CType(box, frmAbout))
@@ -115,22 +99,17 @@ Public Class WindowTests
             Assert.Equal("DKNoteMinder", shown(0).lblName.Text)
             Assert.StartsWith("Version 1.0", shown(0).lblVersion.Text)
             Assert.All(shown, Sub(about) Assert.False(about.Visible))
-        Finally
-            form.Dispose()
-        End Try
+        End Using
     End Sub
 
     <Fact>
     Public Sub LinkGoesToTheDesktop()
         Dim log = Record("xdg-open")
-        Dim form = Start()
-        Try
+        Using form = Start()
             Raise(form.RichTextBox1, "LinkClicked", New LinkClickedEventArgs("http://example.com/a?b=1#c"))
             Assert.True(PumpUntil(Function() File.Exists(log)))
             Assert.Equal("http://example.com/a?b=1#c", File.ReadAllText(log).Trim())
-        Finally
-            form.Dispose()
-        End Try
+        End Using
     End Sub
 
     <Fact>
