@@ -1225,9 +1225,11 @@ err_Renamed:
 		On Error GoTo ErrHandler
 		If e.Button = Windows.Forms.MouseButtons.Right Then
 			cmListbox.Show(ListBox1, New Point(e.X, e.Y))
-		Else
+		ElseIf e.Clicks = 1 Then
 			' Starts a drag of the selected name as text, for RichTextBox1_DragDrop. With nothing
-			' selected, Items(-1) raises error 5, which the handler ignores.
+			' selected, Items(-1) raises error 5, which the handler ignores. The second press of a
+			' double-click starts none: under Mono the drag would take the release that raises
+			' DoubleClick.
 			ListBox1.DoDragDrop(ListBox1.Items(ListBox1.SelectedIndex).ToString, DragDropEffects.Copy)
 		End If
 		Exit Sub

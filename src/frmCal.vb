@@ -20,7 +20,10 @@ Public Class frmCal
     End Sub
 
     Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOK.Click
-        ' Hides rather than closes, so the same instance stays alive and can be shown again.
+        ' Hides rather than closes, so the same instance stays alive and can be shown again. The
+        ' result ends ShowDialog as a close would; under Mono a hide alone leaves the other forms
+        ' disabled.
+        Me.DialogResult = DialogResult.OK
         Me.Hide()
     End Sub
 

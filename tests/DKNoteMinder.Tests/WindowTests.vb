@@ -82,6 +82,7 @@ Public Class WindowTests
             Assert.Equal(2, shown.Count)
             Assert.All(shown, Sub(calendar) Assert.False(calendar.Visible))
             Assert.Same(form.fCal, shown(1))
+            Assert.True(form.Enabled)
         End Using
     End Sub
 
