@@ -1555,6 +1555,8 @@ ErrHandler:
 		Else
 			mnuSizeable.Checked = True
 			Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
+			' Mono keeps the fixed border's size limits otherwise, and the window could not grow.
+			Me.MaximumSize = Screen.PrimaryScreen.Bounds.Size
 			Me.Height = myHeight
 		End If
 	End Sub

@@ -81,10 +81,7 @@ Public Class StartTests
     End Function
 
     Private Function Xdotool(arguments As String) As String
-        Dim run = Process.Start(New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Dim output = run.StandardOutput.ReadToEnd()
-        run.WaitForExit()
-        Return output
+        Return Output("xdotool", arguments)
     End Function
 
     Private Function ReadSetting() As String

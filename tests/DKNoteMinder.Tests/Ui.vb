@@ -94,6 +94,14 @@ Friend Module Ui
         Return log
     End Function
 
+    ''' <summary>Runs an X tool to its end and returns what it printed.</summary>
+    Public Function Output(program As String, arguments As String) As String
+        Dim run = Process.Start(New ProcessStartInfo(program, arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim printed = run.StandardOutput.ReadToEnd()
+        run.WaitForExit()
+        Return printed
+    End Function
+
     ''' <summary>Pumps messages until done is true or five seconds have passed.</summary>
     Public Function PumpUntil(done As Func(Of Boolean)) As Boolean
         Dim limit As Date = Now.AddSeconds(5)

@@ -28,6 +28,19 @@ Public Class WindowTests
     End Sub
 
     <Fact>
+    Public Sub SizeableLetsTheWindowManagerGrowTheWindow()
+        Using form = Start()
+            form.mnuSizeable.PerformClick()
+            Application.DoEvents()
+            ' Mono keeps the size hints on the client window's parent, the window that the manager frames.
+            Dim frame = Text.RegularExpressions.Regex.Match(Output("xwininfo", "-tree -id " & form.Handle.ToInt64()), "Parent window id: (0x[0-9a-f]+)").Groups(1).Value
+            Dim hints = Output("xprop", "-id " & frame & " WM_NORMAL_HINTS")
+            Dim largest = Text.RegularExpressions.Regex.Match(hints, "maximum size: (\d+) by (\d+)")
+            Assert.True(CInt(largest.Groups(1).Value) > form.Width AndAlso CInt(largest.Groups(2).Value) > form.Height, hints)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ExitOffersToSaveThenFadesToTheTrayAndTheTrayShowsItAgain()
         Using form = Start()
             form.RichTextBox1.Text = "unsaved"
