@@ -127,7 +127,7 @@ Friend Class frmAlert
 #End Region
 	
 #Region "Form Setup and Loading"
-	Private Declare Function GetKeyState Lib "user32" (ByVal nVirtKey As Long) As Integer
+	Private Declare Function GetKeyState Lib "user32" (ByVal nVirtKey As Integer) As Integer
 	Private Declare Function SetWindowPos Lib "user32" (ByVal hwnd As Integer, ByVal hWndInsertAfter As Integer, ByVal x As Integer, ByVal y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal wFlags As Integer) As Integer
 	
 	Function IsCapsLockOn() As Boolean
@@ -1090,8 +1090,9 @@ err_Renamed:
 #Region "RichTextBox1 Events"
 	
 	''' <summary>
-	''' A load by drag-drop or list double-click sets a one-shot flag, so that load's TextChanged
-	''' does not mark the note changed. Any other change sets flag to 0.
+	''' While WasDragDrop or WasJustOpened is set, one change leaves flag at 1. A load by drag-drop
+	''' or list double-click clears its flag and sets flag to 1 after LoadFile, since Mono's LoadFile
+	''' raises no TextChanged. Any other change sets flag to 0.
 	''' </summary>
 	Private Sub RichTextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RichTextBox1.TextChanged
 		If WasDragDrop = True Or WasJustOpened = True Then
@@ -1148,7 +1149,7 @@ ErrHandler:
 		RichTextBox1.LoadFile(strFiles, RichTextBoxStreamType.RichText)
 		' Set again after LoadFile, because the load raises TextChanged, which clears it.
 		flag = 1
-		WasDragDrop = True
+		WasDragDrop = False
 		lblCurrentfile.Text = e.Data.GetData(DataFormats.Text).ToString
 		
 		Exit Sub
@@ -1265,6 +1266,7 @@ err_Renamed:
 		
 	End Sub
 	Private Sub mnuListboxOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuListboxOpen.Click
+		If ListBox1.SelectedIndex = -1 Then Exit Sub
 		On Error GoTo err_Renamed
 		Dim myPath As String
 		Dim dkFile As System.IO.FileStream
@@ -1303,6 +1305,7 @@ err_Renamed:
 		dkFile = New FileStream(myFilePath, FileMode.Open, FileAccess.Read)
 		dkReader = New StreamReader(dkFile)
 		RichTextBox1.Text = dkReader.ReadToEnd
+		lblCurrentfile.Text = GetFileName(myFilePath)
 		dkReader.Close()
 		dkFile.Close()
 		
@@ -1311,6 +1314,7 @@ err_Renamed:
 		
 		Dim myMessage As String
 		Dim myChoice As MsgBoxResult
+		If ListBox1.SelectedIndex = -1 Then Exit Sub
 		' The open note, matched by name, cannot be deleted.
 		If lblCurrentfile.Text = ListBox1.Items(ListBox1.SelectedIndex).ToString Then
 			MsgBox("File: " & lblCurrentfile.Text & " is open, it can not be deleted.", MsgBoxStyle.Critical, "Close open file first.")
@@ -1323,7 +1327,6 @@ err_Renamed:
 		myChoice = MsgBox(myMessage, MsgBoxStyle.YesNo, "DKNoteMinder")
 		
 		If myChoice = MsgBoxResult.Yes Then
-			flag = 1
 			myPath = Application.StartupPath
 			filepath = myPath + "\notes\" & ListBox1.Items(ListBox1.SelectedIndex).ToString
 			' Kill deletes the file directly, and the list is rebuilt afterwards.
@@ -1469,6 +1472,7 @@ err_Renamed:
 		Dim myPath As String
 		Dim filepath As String
 		Dim myBooleanValue As Boolean
+		If ListBox1.SelectedIndex = -1 Then Exit Sub
 		myPath = Application.StartupPath
 		' Opens the selected note with the program registered for its file type.
 		filepath = myPath + "\notes\" + ListBox1.Items(ListBox1.SelectedIndex).ToString
@@ -1785,9 +1789,9 @@ ErrHandler:
 		Me.RichTextBox1.SelectionStart = 0
 		RichTextBox1.SelectionLength = 0
 		' Searches resume from myPosX, which keeps its value between clicks. After a hit, myPosX =
-		' start + length + 1. When Find misses, the selection stays at 0 with length 0, so myPosX
-		' becomes 1. That is read as the end of the search and myPosX goes back to 0. Example:
-		' finding "abc" in "abc abc xyz" gives myPosX 4, then 8, then "End of search".
+		' start + length. When Find misses, the selection stays at 0 with length 0, so myPosX
+		' becomes 0, which is read as the end of the search. Example: finding "abc" in "abc abcabc"
+		' gives myPosX 3, then 7, then 10, then "End of search".
 		myPos = myPosX
 		' The body never gets past its first pass, so each click performs exactly one Find.
 		For i = myPos To RichTextBox1.Rtf.Length
@@ -1801,11 +1805,11 @@ ErrHandler:
 				Exit For
 			End If
 			intstartPosition = Me.RichTextBox1.SelectionStart
-			myPosX = intstartPosition + RichTextBox1.SelectionLength + 1
+			myPosX = intstartPosition + RichTextBox1.SelectionLength
 			' The box takes focus so the match shows as selected, since a RichTextBox hides its
 			' selection while unfocused by default.
 			Me.RichTextBox1.Focus() ' Focus the RichTextBox
-			If myPosX = 1 Then
+			If myPosX = 0 Then
 				MsgBox("End of search", MsgBoxStyle.Information, "DKNoteMinder")
 				myPosX = 0
 				Exit Sub
@@ -1843,8 +1847,8 @@ err_Renamed:
 		myPosX = 0
 		' Each pass replaces the one match Find selected, then moves the selection back to 0. A
 		' miss on the next Find therefore leaves SelectionStart at 0 and myPosX at 1, which ends
-		' the loop. The loop also ends when a Find lands on the same start as the pass before, or
-		' after Rtf.Length + 1 passes.
+		' the loop. The loop also ends when a miss leaves the selection at 0, where the pass before
+		' matched, or after Rtf.Length + 1 passes.
 		For i = myPosX To RichTextBox1.Rtf.Length
 			myPrevPosX = myPosX
 			If i = 0 Then
@@ -1852,7 +1856,7 @@ err_Renamed:
 			Else
 				FindAndSelect(textToFind, myPosX)
 			End If
-			If intstartPosition = Me.RichTextBox1.SelectionStart Then ' this is to end at last item and ignore subsequent items
+			If intstartPosition = Me.RichTextBox1.SelectionStart And RichTextBox1.SelectionLength = 0 Then ' this is to end at last item and ignore subsequent items
 				Exit Sub
 			End If
 			intstartPosition = Me.RichTextBox1.SelectionStart
@@ -2013,11 +2017,12 @@ err_Renamed:
 	Private Sub ListBox1_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox1.DoubleClick
 		Dim myPath As String
 		Dim filepath As String
+		If ListBox1.SelectedIndex = -1 Then Exit Sub
         myPath = Application.StartupPath
 		filepath = myPath + "\notes\" + ListBox1.Items(ListBox1.SelectedIndex).ToString
         RichTextBox1.LoadFile(filepath, RichTextBoxStreamType.RichText)
 		lblCurrentfile.Text = GetFileName(filepath)
-		WasJustOpened = True
+		WasJustOpened = False
 		' flag is set after LoadFile, whose TextChanged would otherwise leave it at 0.
 		flag = 1
     End Sub

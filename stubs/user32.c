@@ -9,7 +9,7 @@
 #define VK_NUMLOCK 0x90
 
 /* 1 when the lock key is on, 0 when it is off, as the low bit of the Windows call. */
-int GetKeyState(long long nVirtKey)
+int GetKeyState(int nVirtKey)
 {
     static Display *display;
     XkbStateRec state;

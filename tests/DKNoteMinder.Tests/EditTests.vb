@@ -62,13 +62,16 @@ Public Class EditTests
             form.mnuFindReplace.PerformClick()
             Assert.True(form.GroupBox1.Visible)
             Assert.Equal(width + 265, form.Width)
-            form.RichTextBox1.Text = "abc abc xyz"
+            form.RichTextBox1.Text = "abc abcabc"
             form.TextBox1.Text = "abc"
             form.cmdFindNext.PerformClick()
             Assert.Equal(0, form.RichTextBox1.SelectionStart)
             form.cmdFindNext.PerformClick()
             Assert.Equal(4, form.RichTextBox1.SelectionStart)
             Assert.Equal(3, form.RichTextBox1.SelectionLength)
+            ' The match right after the last one, which ends the note.
+            Assert.Empty(Run(Sub() form.cmdFindNext.PerformClick(), Press(DialogResult.OK)))
+            Assert.Equal(7, form.RichTextBox1.SelectionStart)
             Assert.Equal({"End of search"}, Run(Sub() form.cmdFindNext.PerformClick(), Press(DialogResult.OK)))
 
             form.cmdCancel.PerformClick()
@@ -91,6 +94,12 @@ Public Class EditTests
             form.TextBox1.Text = "zzz"
             Assert.Equal({"zzz not found."}, Run(Sub() form.cmdReplaceAll.PerformClick(), Press(DialogResult.OK)))
             Assert.Equal("q q xyz", form.RichTextBox1.Text)
+            ' Replacing with nothing also reaches the matches that follow at the same place.
+            form.RichTextBox1.Text = "x--y"
+            form.TextBox1.Text = "-"
+            form.TextBox2.Text = ""
+            Run(Sub() form.cmdReplaceAll.PerformClick(), Press(DialogResult.OK))
+            Assert.Equal("xy", form.RichTextBox1.Text)
         End Using
     End Sub
 End Class

@@ -72,27 +72,39 @@ Public Class NoteTests
     <Fact>
     Public Sub DoubleClickAndDropOpenANote()
         Using form = Start("a.rtf", "b.rtf")
+            Raise(form.ListBox1, "DoubleClick", EventArgs.Empty)
+            Assert.Equal("New", form.lblCurrentfile.Text)
             form.ListBox1.SelectedItem = "b.rtf"
             Raise(form.ListBox1, "DoubleClick", EventArgs.Empty)
             Assert.Equal("text of b.rtf", form.RichTextBox1.Text.Trim())
             Assert.Equal("b.rtf", form.lblCurrentfile.Text)
+            form.RichTextBox1.AppendText("!")
+            Assert.Equal({"Do you want to save the changes?"}, Run(Sub() Raise(form.RichTextBox1, "DragDrop", Dropped("a.rtf")), Press(DialogResult.No)))
 
-            Raise(form.RichTextBox1, "DragDrop", Dropped("a.rtf"))
             Assert.Equal("text of a.rtf", form.RichTextBox1.Text.Trim())
             Assert.Equal("a.rtf", form.lblCurrentfile.Text)
 
-            Dim said = Run(Sub() Raise(form.RichTextBox1, "DragDrop", Dropped("none.rtf")), Press(DialogResult.OK))
-            Assert.StartsWith("Drag Drop - Error:", said.Single())
+            ' The first edit after a drop counts as unsaved too.
+            form.RichTextBox1.AppendText("!")
+            Dim said = Run(Sub() Raise(form.RichTextBox1, "DragDrop", Dropped("none.rtf")), Press(DialogResult.No), Press(DialogResult.OK))
+            Assert.Equal("Do you want to save the changes?", said(0))
+            Assert.StartsWith("Drag Drop - Error:", said(1))
         End Using
     End Sub
 
     <Fact>
     Public Sub ListMenuOpensAndDeletesButNotTheOpenNote()
         Using form = Start("a.rtf", "b.rtf")
+            ' With no name selected, Open and Delete do nothing.
+            Assert.Empty(Run(Sub() form.mnuListboxOpen.PerformClick(), Press(DialogResult.OK)))
+            form.mnuListboxdel.PerformClick()
+            Assert.Equal(2, Directory.GetFiles(Notes).Length)
+
             form.ListBox1.SelectedItem = "a.rtf"
             form.mnuListboxOpen.PerformClick()
             Assert.Equal("a.rtf", form.lblCurrentfile.Text)
             Assert.Equal("text of a.rtf", form.RichTextBox1.Text.Trim())
+            form.RichTextBox1.AppendText("!")
 
             Dim said = Run(Sub() form.mnuListboxdel.PerformClick(), Press(DialogResult.OK))
             Assert.Equal({"File: a.rtf is open, it can not be deleted."}, said)
@@ -103,6 +115,18 @@ Public Class NoteTests
             Assert.Equal({"Do you want to delete file: b.rtf?"}, said)
             Assert.False(File.Exists(Path.Combine(Notes, "b.rtf")))
             Assert.Equal({"a.rtf"}, form.ListBox1.Items.Cast(Of String))
+            ' Deleting another note leaves the open one's edit unsaved.
+            Assert.Equal({"Do you want to save the changes?"}, Run(Sub() form.mnuNew.PerformClick(), Press(DialogResult.No)))
+
+            ' A note that LoadFile cannot read is read as plain text, under its own name.
+            form.ListBox1.SelectedItem = "a.rtf"
+            form.mnuListboxOpen.PerformClick()
+            File.WriteAllText(Path.Combine(Notes, "t.txt"), "it\'s plain")
+            form.cmdLoadFiles.PerformClick()
+            form.ListBox1.SelectedItem = "t.txt"
+            Assert.StartsWith("File List Open - Error:", Run(Sub() form.mnuListboxOpen.PerformClick(), Press(DialogResult.OK)).Single())
+            Assert.Equal("it\'s plain", form.RichTextBox1.Text)
+            Assert.Equal("t.txt", form.lblCurrentfile.Text)
         End Using
     End Sub
 
@@ -122,6 +146,8 @@ Public Class NoteTests
     Public Sub OpenWithHandsTheSelectedNoteToTheDesktop()
         Dim log = Record("xdg-open")
         Using form = Start("a.rtf")
+            form.cmdSendtoWrdpad.PerformClick()
+            Assert.False(File.Exists(log))
             form.ListBox1.SelectedItem = "a.rtf"
             form.cmdSendtoWrdpad.PerformClick()
             Assert.True(PumpUntil(Function() File.Exists(log)))
