@@ -1090,9 +1090,9 @@ err_Renamed:
 #Region "RichTextBox1 Events"
 	
 	''' <summary>
-	''' While WasDragDrop or WasJustOpened is set, one change leaves flag at 1. A load by drag-drop
-	''' or list double-click clears its flag and sets flag to 1 after LoadFile, since Mono's LoadFile
-	''' raises no TextChanged. Any other change sets flag to 0.
+	''' While WasDragDrop or WasJustOpened is set, one change leaves flag at 1. No load sets them any
+	''' more: Mono's LoadFile raises no TextChanged to take them, so a load by drag-drop or list
+	''' double-click clears its flag and sets flag to 1 after LoadFile. Any other change sets flag to 0.
 	''' </summary>
 	Private Sub RichTextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RichTextBox1.TextChanged
 		If WasDragDrop = True Or WasJustOpened = True Then
