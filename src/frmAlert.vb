@@ -144,7 +144,7 @@ Friend Class frmAlert
 		IsNumLockOn = (x = 1 Or x = -127)
 	End Function
 	
-	Public Sub DefaultControlsLoction()
+	Public Sub DefaultControlsLocation()
 		
 	End Sub
 	
@@ -408,7 +408,7 @@ err_Renamed:
 	''' mnuFindReplaceClick and cmdCancelClick each let one resize in the Normal state skip the rest
 	''' of this layout, so the handler that set the flag keeps its own sizing.
 	''' </summary>
-	Private Sub frm_Alert_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+	Private Sub frmAlert_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Resize
 		Dim myExit As Boolean
 		myExit = True
 		Call HideFileList()
@@ -563,7 +563,7 @@ err_Renamed:
 		Dim myOnOffText As Object
 		Dim myOption As Object
 		Dim myText As String
-        Dim statusbareindex As Object
+        Dim statusBarWidth As Object
 		Dim i As Int32
 		
 		' Any error jumps to the handler, which only shows a message, so every later step of Load
@@ -641,13 +641,13 @@ ContinueToEndOfSub:
 		' Starts the session with no unsaved edits.
 		flag = 1
 		Me.Height = 265
-		statusbareindex = StatusBar1.Panels(0).Width
-		statusbareindex = statusbareindex + StatusBar1.Panels(1).Width
-		statusbareindex = statusbareindex + StatusBar1.Panels(2).Width
-		statusbareindex = statusbareindex + StatusBar1.Panels(3).Width
+		statusBarWidth = StatusBar1.Panels(0).Width
+		statusBarWidth = statusBarWidth + StatusBar1.Panels(1).Width
+		statusBarWidth = statusBarWidth + StatusBar1.Panels(2).Width
+		statusBarWidth = statusBarWidth + StatusBar1.Panels(3).Width
 		' The width is the four status-bar panels plus 30, so all of them fit. Example: four
 		' panels of 100 pixels give 430.
-		Me.Width = statusbareindex + 30
+		Me.Width = statusBarWidth + 30
 		cboMinutes.Items.Add("1")
 		cboMinutes.Items.Add("5")
 		cboMinutes.Items.Add("10")
@@ -1600,7 +1600,7 @@ ErrHandler:
 #End Region
 #Region "DKNoteMinder Functions"
 	Private Sub mnuDefault_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDefault.Click
-		Dim statusbareindex As Object
+		Dim statusBarWidth As Object
 		
 		
 		' WindowState is set to Normal first, so the size and position assignments below take
@@ -1624,11 +1624,11 @@ ErrHandler:
 			System.Drawing.Font("Arial", 8.5!)
 		cmdExpand.Text = "v"
 		Me.Height = 265
-		statusbareindex = StatusBar1.Panels(0).Width
-		statusbareindex = statusbareindex + StatusBar1.Panels(1).Width
-		statusbareindex = statusbareindex + StatusBar1.Panels(2).Width
-		statusbareindex = statusbareindex + StatusBar1.Panels(3).Width
-		Me.Width = statusbareindex + 30
+		statusBarWidth = StatusBar1.Panels(0).Width
+		statusBarWidth = statusBarWidth + StatusBar1.Panels(1).Width
+		statusBarWidth = statusBarWidth + StatusBar1.Panels(2).Width
+		statusBarWidth = statusBarWidth + StatusBar1.Panels(3).Width
+		Me.Width = statusBarWidth + 30
 		'End resizing form and controls to default window size
 		ExpandForm = False
 		Panel1.Dock = DockStyle.None
@@ -1736,7 +1736,7 @@ ErrHandler:
 				cmdExpand.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left
 				lblCurrentfile.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left
 				' The anchors set above are Top|Left, so the editor keeps its width while the form
-				' grows and the 265 pixels go to GroupBox1. frm_Alert_Resize takes the same 265
+				' grows and the 265 pixels go to GroupBox1. frmAlert_Resize takes the same 265
 				' off when leaving the maximized state.
 				Me.Width = Me.Width + 265
 				GroupBox1.Top = RichTextBox1.Top
