@@ -263,8 +263,7 @@ err_Renamed:
 	
 	'UPGRADE_WARNING: Event cboMinutes.SelectedIndexChanged may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
 	Private Sub cboMinutes_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboMinutes.SelectedIndexChanged
-		Dim intReturn As Integer
-		intReturn = INIWrite("Frequency", "Minutes", cboMinutes.Text, VB6.GetPath() & "\settings.ini")
+		INIWrite("Frequency", "Minutes", cboMinutes.Text, VB6.GetPath() & "\settings.ini")
 		xMinutes = 0
 		
 	End Sub
@@ -409,8 +408,6 @@ err_Renamed:
 	''' of this layout, so the handler that set the flag keeps its own sizing.
 	''' </summary>
 	Private Sub frmAlert_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Resize
-		Dim myExit As Boolean
-		myExit = True
 		Call HideFileList()
 		' Cleared right after HideFileList, so only the first resize raised by an expand click
 		' skips the collapse layout.
@@ -560,7 +557,6 @@ err_Renamed:
 	End Sub
 	
 	Private Sub frmAlert_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-		Dim myOnOffText As Object
 		Dim myOption As Object
 		Dim myText As String
         Dim statusBarWidth As Object
@@ -659,7 +655,7 @@ ContinueToEndOfSub:
 		' If settings.ini is missing, a default of 5 minutes is written. If it exists, it supplies
 		' the combo text and CheckFrequency. CInt raises on an empty or non-numeric value.
 		If fileExists(myPath) = False Then
-			myOnOffText = INIWrite("Frequency", "Minutes", "5", VB6.GetPath() & "\settings.ini")
+			INIWrite("Frequency", "Minutes", "5", VB6.GetPath() & "\settings.ini")
 		Else
 			myText = INIRead("Frequency", "Minutes", VB6.GetPath() & "\settings.ini")
 			cboMinutes.Text = myText
@@ -682,7 +678,7 @@ ContinueToEndOfSub:
 		' Puts the form's right edge on the screen's right edge, and its top at half the screen
 		' height plus (Height - 580). Example: a screen 1080 high and Height 265 give 540 - 315 =
 		' 225.
-		Me.SetBounds(Screen.GetBounds(Me).Width - (Me.Width + 0), Screen.GetBounds(Me).Height / 2 + (Me.Height - 580), Me.Width, Me.Height, BoundsSpecified.Location)
+		Me.SetBounds(Screen.GetBounds(Me).Width - Me.Width, Screen.GetBounds(Me).Height / 2 + (Me.Height - 580), Me.Width, Me.Height, BoundsSpecified.Location)
 		myLeft = Me.Left
 		myHeight = Me.Height
 		myWidth = Me.Width
@@ -736,32 +732,24 @@ err_Renamed:
 	Private Sub lblOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblOK.Click
 	End Sub
 	Private Sub lblOK_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lblOK.MouseMove
-		Dim Button As Short = eventArgs.Button \ &H100000
-		Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000
-		Dim x As Single = VB6.PixelsToTwipsX(eventArgs.X)
-		Dim y As Single = VB6.PixelsToTwipsY(eventArgs.Y)
 		lblOK.BackColor = System.Drawing.ColorTranslator.FromOle(&HC0C0C0)
 	End Sub
 	
 	Private Sub lblRead_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblRead.Click
 	End Sub
 	Private Sub lblRead_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lblRead.MouseMove
-		Dim Button As Short = eventArgs.Button \ &H100000
-		Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000
-		Dim x As Single = VB6.PixelsToTwipsX(eventArgs.X)
-		Dim y As Single = VB6.PixelsToTwipsY(eventArgs.Y)
 		lblRead.BackColor = System.Drawing.ColorTranslator.FromOle(&HC0C0C0)
 	End Sub
 	
 	Private Sub lblSettings_Click()
 		DefInstance.Height = VB6.TwipsToPixelsY(4680)
 		
-		While Not VB6.PixelsToTwipsY(CInt(DefInstance.Top)) = (VB6.PixelsToTwipsY(Screen.PrimaryScreen.Bounds.Height) - VB6.PixelsToTwipsY(CInt(DefInstance.Height)) - 500)
-			DefInstance.Top = VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(CInt(DefInstance.Top)) - 1)
+		While Not VB6.PixelsToTwipsY(DefInstance.Top) = (VB6.PixelsToTwipsY(Screen.PrimaryScreen.Bounds.Height) - VB6.PixelsToTwipsY(DefInstance.Height) - 500)
+			DefInstance.Top = VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(DefInstance.Top) - 1)
 			System.Windows.Forms.Application.DoEvents()
 		End While
-		While Not VB6.PixelsToTwipsY(CInt(DefInstance.Top)) = (VB6.PixelsToTwipsY(Screen.PrimaryScreen.Bounds.Height) - VB6.PixelsToTwipsY(CInt(DefInstance.Height)) - 500)
-			DefInstance.Top = VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(CInt(DefInstance.Top)) - 1)
+		While Not VB6.PixelsToTwipsY(DefInstance.Top) = (VB6.PixelsToTwipsY(Screen.PrimaryScreen.Bounds.Height) - VB6.PixelsToTwipsY(DefInstance.Height) - 500)
+			DefInstance.Top = VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(DefInstance.Top) - 1)
 			System.Windows.Forms.Application.DoEvents()
 		End While
 	End Sub
@@ -1471,14 +1459,11 @@ err_Renamed:
 	Private Sub cmdSendtoWrdpad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSendtoWrdpad.Click
 		Dim myPath As String
 		Dim filepath As String
-		Dim myBooleanValue As Boolean
 		If ListBox1.SelectedIndex = -1 Then Exit Sub
 		myPath = Application.StartupPath
 		' Opens the selected note with the program registered for its file type.
 		filepath = myPath + "\notes\" + ListBox1.Items(ListBox1.SelectedIndex).ToString
-		myBooleanValue = ExecuteFile(filepath)
-		If myBooleanValue = False Then
-		End If
+		ExecuteFile(filepath)
 		
 	End Sub
 	Private Sub mnuPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPrint.Click
@@ -1486,7 +1471,7 @@ err_Renamed:
 		On Error GoTo ErrHandler
 		Dim myPath As String
 		Dim filepath As String
-		myPath = Application.StartupPath & ""
+		myPath = Application.StartupPath
 		filepath = "\notes\" & ListBox1.Items(ListBox1.SelectedIndex).ToString
 		' The path is quoted so that a name with spaces reaches WordPad as one argument.
 		System.Diagnostics.Process.Start("wordpad.exe", """" & myPath & filepath & """")
@@ -1661,7 +1646,7 @@ ErrHandler:
 			End If
 		End If
 		' Same placement as in Load.
-		Me.SetBounds(Screen.GetBounds(Me).Width - (Me.Width + 0), Screen.GetBounds(Me).Height / 2 + (Me.Height - 580), Me.Width, Me.Height, BoundsSpecified.Location)
+		Me.SetBounds(Screen.GetBounds(Me).Width - Me.Width, Screen.GetBounds(Me).Height / 2 + (Me.Height - 580), Me.Width, Me.Height, BoundsSpecified.Location)
 		myPreExpandTop = Me.Top 
 		myLeft = Me.Left
 		myHeight = Me.Height
@@ -1702,8 +1687,6 @@ ErrHandler:
 	End Sub
 	
 	Private Sub mnuFindReplace_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFindReplace.Click
-		Dim myTrue As Boolean
-		myTrue = True
 		mnuFindReplaceClick = True
 		' A maximized form cannot grow, so the editor, the button and the list shrink by the
 		' group's width plus 40 to make room.
@@ -1724,7 +1707,7 @@ ErrHandler:
 			myWidth = Me.Width
 			' ExpandRight stops a second click from widening the form again while the panel is
 			' already open.
-			If ExpandRight = myTrue Then
+			If ExpandRight = True Then
 			Else
 				ExpandRight = True
 				myPreExpandTop = Me.Top 

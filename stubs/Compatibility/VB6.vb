@@ -1,5 +1,5 @@
 ' Stand-in for the VB6 compatibility library (not to be had here): the folder of the exe and
-' conversions between twips and pixels at the screen's DPI, the members frmAlert calls.
+' conversions between twips and pixels at the screen's vertical DPI, the members frmAlert calls.
 Namespace Microsoft.VisualBasic.Compatibility
 
     Public NotInheritable Class VB6
@@ -11,20 +11,15 @@ Namespace Microsoft.VisualBasic.Compatibility
         End Function
 
         Public Shared Function TwipsToPixelsY(ByVal Y As Double) As Double
-            Return Y * ScreenDpi(False) / TwipsPerInch
-        End Function
-
-        Public Shared Function PixelsToTwipsX(ByVal X As Double) As Double
-            Return X * TwipsPerInch / ScreenDpi(True)
+            Return Y * ScreenDpi() / TwipsPerInch
         End Function
 
         Public Shared Function PixelsToTwipsY(ByVal Y As Double) As Double
-            Return Y * TwipsPerInch / ScreenDpi(False)
+            Return Y * TwipsPerInch / ScreenDpi()
         End Function
 
-        Private Shared Function ScreenDpi(ByVal horizontal As Boolean) As Double
+        Private Shared Function ScreenDpi() As Double
             Using g As System.Drawing.Graphics = System.Drawing.Graphics.FromHwnd(System.IntPtr.Zero)
-                If horizontal Then Return g.DpiX
                 Return g.DpiY
             End Using
         End Function
